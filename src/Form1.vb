@@ -20,7 +20,7 @@ Public Class Form1
             .Add("SendToPhp", "SendToPhp")
         End With
 
-        Dim lvict As New ListView.ListViewItemCollection(ListView1)
+        Dim lvict As ListView.ListViewItemCollection = ListView1.Items
 
         For Each itemFilm As Film In Films.Films
             For Each itemVid As Video In itemFilm.Videos
@@ -89,7 +89,7 @@ Public Class Form1
             .Add(col0)
         End With
 
-        Dim lvict As New ListView.ListViewItemCollection(ListView2)
+        Dim lvict As ListView.ListViewItemCollection = ListView2.Items
 
         For Each itemfilm As String In Films.FilmsSansVideo
             Dim arrayItem As String() = {itemfilm}

@@ -43,6 +43,11 @@ Public Class Video
             End If
         End Get
     End Property
+    Default Public ReadOnly Property Item(ByVal key As String) As Object
+        Get
+            Return Me.GeneralInfos(key)
+        End Get
+    End Property
     Private _GeneralInfos As Dictionary(Of String, Object)
 
 #Region " constructor ..."
@@ -70,7 +75,7 @@ Public Class Video
 #Region " Méthodes privées "
 
     ''' <summary>
-    ''' Call once per instance: a second call throws, since Add rejects keys already present.
+    ''' A second call stores the values again over those already present.
     ''' </summary>
     Public Sub ExtractInfo_Generale()
         If IsNothing(Me._GeneralInfos) Then
@@ -81,9 +86,9 @@ Public Class Video
         ' Open returns 1 on success; otherwise no keys are added.
         If oMedia.Open(Me._FullPath) = 1 Then
             With Me.GeneralInfos
-                .Add("UniqueID", oMedia.Get(StreamKind.General, 0, "UniqueID"))
-                .Add("Duration/String3", oMedia.Get(StreamKind.General, 0, "Duration/String3"))
-                .Add("FileSize", oMedia.Get(StreamKind.General, 0, "FileSize"))
+                .Item("UniqueID") = oMedia.Get(StreamKind.General, 0, "UniqueID")
+                .Item("Duration/String3") = oMedia.Get(StreamKind.General, 0, "Duration/String3")
+                .Item("FileSize") = oMedia.Get(StreamKind.General, 0, "FileSize")
             End With
             oMedia.Close()
         End If
