@@ -68,12 +68,17 @@ Public Class Form1
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles GetFilms.Click
         ToLV.Enabled = False
         ExtractInfos.Enabled = False
+        Label1.Text = Nothing
 
         ' A fresh collection is made on each scan; rows built earlier stay shown until ToLV is
-        ' clicked again.
+        ' clicked again. A folder that can't be read is told in Label1 and leaves what was read.
         Films = New FilmCollection
 
-        Films.ScanDirectory(TextBox1.Text)
+        Try
+            Films.ScanDirectory(TextBox1.Text)
+        Catch ex As Exception
+            Label1.Text = ex.Message
+        End Try
 
         ToLV.Enabled = True
         ExtractInfos.Enabled = True

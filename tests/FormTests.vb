@@ -75,6 +75,20 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub GetFilmsOnAMissingFolderSaysSoAndLetsTheUserScanAgain()
+        Dim missing As String = Path.Combine(_Root, "Missing")
+
+        Scan(missing)
+
+        Assert.Contains(missing, _Form.Label1.Text)
+        Assert.True(_Form.ToLV.Enabled)
+        MakeFolder("Alien", "a.avi")
+        Scan(_Root)
+        Assert.Equal("", _Form.Label1.Text)
+        Assert.Equal(1, _Form.Films.NbFilms)
+    End Sub
+
+    <Fact>
     Public Sub ScanDirectoryReadsTheFirst50FoldersInPathOrder()
         For i = 51 To 0 Step -1
             MakeFolder("F" & i.ToString("00"))
