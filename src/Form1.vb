@@ -49,7 +49,7 @@ Public Class Form1
         ListView1.Update()
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Parcourir.Click
+    Private Sub Parcourir_Click(sender As Object, e As EventArgs) Handles Parcourir.Click
         Dim fb1 As New FolderBrowserDialog
         fb1.SelectedPath = My.Computer.FileSystem.SpecialDirectories.MyDocuments
         If fb1.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -59,13 +59,13 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles ExtractInfos.Click
+    Private Sub ExtractInfos_Click(sender As Object, e As EventArgs) Handles ExtractInfos.Click
         Label1.Text = Nothing
         Films.Extraction()
         Label1.Text = "Extraction Ok"
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles GetFilms.Click
+    Private Sub GetFilms_Click(sender As Object, e As EventArgs) Handles GetFilms.Click
         ToLV.Enabled = False
         ExtractInfos.Enabled = False
         Label1.Text = Nothing
@@ -104,7 +104,7 @@ Public Class Form1
             lvict.Add(lvi)
         Next
     End Sub
-    Private Sub ListingFrm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         TextBox1.Text = "\\nas.example\Films"
 
         ' Both stay off until GetFilms has built Films, which the ToLV and ExtractInfos handlers
