@@ -52,8 +52,6 @@ Public Class Video
 
 #Region " constructor ..."
     Public Sub New(ByVal FileName As String)
-        MyBase.New()
-
         Me._FullPath = FileName
 
         ' Throws on an empty or malformed path; the file itself need not exist.
